@@ -2071,6 +2071,7 @@ Vls:        Do While Lc < psizeX
 
 
 #Region "API宣言"
+#If Not HOST_STUBS Then
     'INIセクション読み出し 文字列
     Declare Auto Function GetPrivateProfileString Lib "KERNEL32.DLL" (
         ByVal lpAppName As String,
@@ -2093,6 +2094,7 @@ Vls:        Do While Lc < psizeX
         ByVal lpKeyName As String,
         ByVal lpString As String,
         ByVal lpFileName As String) As Integer
+#End If
 
 #End Region
 

@@ -542,7 +542,7 @@ Public Class Form1
                 If (FreqStartKH > UpperLimitFreqKH - 1000) Then FreqStartKH = UpperLimitFreqKH - 1000  '上限-1000KHz
                 If FreqStartKH Mod 100 <> 0 Then        ' 20210118          丸め(100KHz単位)
                     stmp = FreqStartKH
-                    FreqStartKH = stmp \ 100 * 100
+                    FreqStartKH = (stmp \ 100) * 100
                 End If
                 StartFreqBox.Text = FreqStartKH.ToString("#,0")
 
@@ -638,7 +638,7 @@ Public Class Form1
                 End Try
 
                 'Wait Sweep device receive finished.
-                Do While ((comRate <> 921601) And (sndCount > rcvCount + 10)) '                           20200119
+                Do While ((SerialPort1.BaudRate <> 921601) And (sndCount > rcvCount + 10)) '                           20200119
                     ' ・・STM32 USB通信のとき return まで
                     WaitRecv0()
                 Loop

@@ -897,7 +897,7 @@ X5RTN:
     Private Sub CCopyBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CCopyBtn.Click
         ' MinimumSize and MaximumSize are both 580 × 718, so this leaves the form at that fixed
         ' size before it is captured.
-        Me.Size = New System.Drawing.Size(48, 65)
+        Me.Size = Me.MinimumSize
         Dim fileName As String
         Dim bmpAll As New Bitmap(Me.Width, Me.Height)
         Me.DrawToBitmap(bmpAll, New Rectangle(0, 0, Me.Width, Me.Height))

@@ -30,5 +30,10 @@ Public Class StartEndTests
         f = Open()
         Assert.Equal("7,000", Ctl(Of TextBox)(f, "CenterFreqBox").Text)
         Assert.Equal("±250KHz", Ctl(Of ComboBox)(f, "CmbFreqWidth").Text)
+
+        ' Closing the window saves too.
+        Ctl(Of ComboBox)(f, "CmbFreqWidth").SelectedIndex = 4
+        f.Close()
+        Assert.Contains("Width(KHz)=1000", IniText())
     End Sub
 End Class

@@ -6,31 +6,45 @@ Imports System.Text
 
 Module Kernel32
 
-    Private Function FindValue(ByVal lines As String(), ByVal section As String, ByVal key As String) As String
-        Dim inSection As Boolean = False
-        For Each line As String In lines
-            Dim t As String = line.Trim()
-            If t.StartsWith("[") AndAlso t.EndsWith("]") Then
-                inSection = String.Equals(t.Substring(1, t.Length - 2).Trim(), section, StringComparison.OrdinalIgnoreCase)
-            ElseIf inSection AndAlso t.Contains("=") Then
-                Dim eq As Integer = t.IndexOf("=")
-                If String.Equals(t.Substring(0, eq).Trim(), key, StringComparison.OrdinalIgnoreCase) Then
-                    Return t.Substring(eq + 1).Trim()
-                End If
-            End If
-        Next
-        Return Nothing
+    Private Function ReadLines(ByVal lpFileName As String) As List(Of String)
+        If File.Exists(lpFileName) Then Return New List(Of String)(File.ReadAllLines(lpFileName))
+        Return New List(Of String)
     End Function
 
-    Private Function ReadLines(ByVal lpFileName As String) As String()
-        If File.Exists(lpFileName) Then Return File.ReadAllLines(lpFileName)
-        Return New String() {}
+    Private Function SameName(ByVal a As String, ByVal b As String) As Boolean
+        Return String.Equals(a.Trim(), b, StringComparison.OrdinalIgnoreCase)
+    End Function
+
+    ' Returns the line of the key in the section, or -1. insertAt is where a new key of the section
+    ' goes, after its last line that is not blank, or -1 when the section is missing.
+    Private Function FindKey(ByVal lines As List(Of String), ByVal section As String, ByVal key As String,
+                             ByRef insertAt As Integer) As Integer
+        Dim inSection As Boolean = False
+        insertAt = -1
+        For i As Integer = 0 To lines.Count - 1
+            Dim t As String = lines(i).Trim()
+            If t.StartsWith("[") AndAlso t.EndsWith("]") Then
+                If inSection Then Exit For
+                inSection = SameName(t.Substring(1, t.Length - 2), section)
+            ElseIf inSection AndAlso t.Contains("=") AndAlso SameName(t.Substring(0, t.IndexOf("=")), key) Then
+                Return i
+            End If
+            If inSection AndAlso t <> "" Then insertAt = i + 1
+        Next
+        Return -1
+    End Function
+
+    Private Function ReadValue(ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpFileName As String) As String
+        Dim lines As List(Of String) = ReadLines(lpFileName)
+        Dim at As Integer = FindKey(lines, lpAppName, lpKeyName, Nothing)
+        If at < 0 Then Return Nothing
+        Return lines(at).Substring(lines(at).IndexOf("=") + 1).Trim()
     End Function
 
     Public Function GetPrivateProfileString(ByVal lpAppName As String, ByVal lpKeyName As String,
                                             ByVal lpDefault As String, ByVal lpReturnedString As StringBuilder,
                                             ByVal nSize As Integer, ByVal lpFileName As String) As Integer
-        Dim value As String = FindValue(ReadLines(lpFileName), lpAppName, lpKeyName)
+        Dim value As String = ReadValue(lpAppName, lpKeyName, lpFileName)
         If value Is Nothing Then value = lpDefault
         If value.Length > nSize - 1 Then value = value.Substring(0, Math.Max(nSize - 1, 0))
         lpReturnedString.Length = 0
@@ -40,35 +54,24 @@ Module Kernel32
 
     Public Function GetPrivateProfileInt(ByVal lpAppName As String, ByVal lpKeyName As String,
                                          ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
-        Dim value As String = FindValue(ReadLines(lpFileName), lpAppName, lpKeyName)
+        Dim value As String = ReadValue(lpAppName, lpKeyName, lpFileName)
         If value Is Nothing Then Return nDefault
         Return CInt(Val(value))
     End Function
 
     Public Function WritePrivateProfileString(ByVal lpAppName As String, ByVal lpKeyName As String,
                                               ByVal lpString As String, ByVal lpFileName As String) As Integer
-        Dim lines As New List(Of String)(ReadLines(lpFileName))
-        Dim sectionAt As Integer = -1
-        Dim insertAt As Integer = lines.Count
-        For i As Integer = 0 To lines.Count - 1
-            Dim t As String = lines(i).Trim()
-            If t.StartsWith("[") AndAlso t.EndsWith("]") Then
-                If sectionAt >= 0 Then Exit For
-                If String.Equals(t.Substring(1, t.Length - 2).Trim(), lpAppName, StringComparison.OrdinalIgnoreCase) Then sectionAt = i
-            ElseIf sectionAt >= 0 AndAlso t.Contains("=") Then
-                If String.Equals(t.Substring(0, t.IndexOf("=")).Trim(), lpKeyName, StringComparison.OrdinalIgnoreCase) Then
-                    lines(i) = lpKeyName & "=" & lpString
-                    File.WriteAllLines(lpFileName, lines)
-                    Return 1
-                End If
-            End If
-            If sectionAt >= 0 AndAlso t <> "" Then insertAt = i + 1
-        Next
-        If sectionAt < 0 Then
+        Dim lines As List(Of String) = ReadLines(lpFileName)
+        Dim insertAt As Integer
+        Dim at As Integer = FindKey(lines, lpAppName, lpKeyName, insertAt)
+        If at >= 0 Then
+            lines(at) = lpKeyName & "=" & lpString
+        ElseIf insertAt >= 0 Then
+            lines.Insert(insertAt, lpKeyName & "=" & lpString)
+        Else
             lines.Add("[" & lpAppName & "]")
-            insertAt = lines.Count
+            lines.Add(lpKeyName & "=" & lpString)
         End If
-        lines.Insert(insertAt, lpKeyName & "=" & lpString)
         File.WriteAllLines(lpFileName, lines)
         Return 1
     End Function

@@ -641,7 +641,10 @@ Public Class Form1
                 Do While ((SerialPort1.BaudRate <> 921601) And (sndCount > rcvCount + 10)) '                           20200119
                     ' ・・STM32 USB通信のとき return まで
                     WaitRecv0()
+                    StartTime += 1
+                    If StartTime > 200 Then GoTo TIloop
                 Loop
+                StartTime = 0
 
                 ' Spot mode sends a single frame and leaves the loop. Every graph column but 250
                 ' is set to 9999, so nothing is drawn there.

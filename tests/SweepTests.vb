@@ -155,6 +155,14 @@ Public Class SweepTests
         Assert.False(f.SerialPort1.IsOpen)
         Assert.Equal("Connect", Ctl(Of Button)(f, "ConnectButton").Text)
         Assert.Equal(Color.WhiteSmoke, Ctl(Of Button)(f, "StartButton").BackColor)
+
+        ' extUART stops after 10 unanswered frames and then times out the same way.
+        Messages.Clear()
+        Ctl(Of ComboBox)(f, "cmbBaudRate").SelectedIndex = 0
+        Connect(f, "NONE")
+        Sweep(f, "RadioBtnCALB")
+        Assert.Equal({"一定時間以内に受信が完了しませんでした:snd=11 rcv=0"}, Messages)
+        Assert.False(f.SerialPort1.IsOpen)
     End Sub
 
     <Fact>

@@ -1920,6 +1920,14 @@ Vls:        Do While Lc < psizeX
 
         End If
 
+        ' Releases the pens and Graphics, and each bitmap that no marker box has taken.
+        For Each d As IDisposable In New IDisposable() {g1, g2, g3, myP1, myP2, myP3}
+            d.Dispose()
+        Next
+        If PictureBoxM1.Image IsNot bmp1 Then bmp1.Dispose()
+        If PictureBoxM2.Image IsNot bmp2 Then bmp2.Dispose()
+        If PictureBoxM3.Image IsNot bmp3 Then bmp3.Dispose()
+
     End Sub
 
     ''' <summary>

@@ -152,12 +152,12 @@ Public Class Form1
 
         'COMポート速度設定
         cmbBaudRate.Items.Clear()
-        Dim rateitem0 As New BuadRateItem()
+        Dim rateitem0 As New BaudRateItem()
         rateitem0.NAME = "extUART"      ' ダミー    CPUに配線されたFT232RLの使用
         rateitem0.BAUDRATE = 921600     ' ボーレート 921600=使ってない。単純目印
         cmbBaudRate.Items.Add(rateitem0)
 
-        Dim rateitem1 As New BuadRateItem()
+        Dim rateitem1 As New BaudRateItem()
         rateitem1.NAME = "STM32_USB"    ' 実際のUSB
         rateitem1.BAUDRATE = 921601     ' ボーレート   921601=使ってない。単純目印
         cmbBaudRate.Items.Add(rateitem1)
@@ -379,7 +379,7 @@ Public Class Form1
         Else
             If cmbPortName.SelectedItem Is Nothing Then Exit Sub
             SerialPort1.PortName = cmbPortName.SelectedItem.ToString
-            Dim rateitem As BuadRateItem = cmbBaudRate.SelectedItem
+            Dim rateitem As BaudRateItem = cmbBaudRate.SelectedItem
             SerialPort1.BaudRate = rateitem.BAUDRATE
             SerialPort1.DataBits = 8
             SerialPort1.Parity = Parity.None
@@ -689,7 +689,7 @@ TIloop:
             ' After a timeout the port is closed, so the user has to press Connect again before
             ' the next Start.
             If StartTime > 200 Then
-                SirialForcedClose()
+                SerialForcedClose()
                 StartButton.BackColor = Color.WhiteSmoke
                 Exit Sub
             End If
@@ -813,7 +813,7 @@ X5RTN:
     End Sub
 
     'タイムオーバー閉じ
-    Private Sub SirialForcedClose()
+    Private Sub SerialForcedClose()
         If SerialPort1.IsOpen = True Then
             ' Portはオープン中なのでクローズする
             SerialPort1.Close()
@@ -1050,11 +1050,11 @@ X5RTN:
 
     'COM port または、baud rate 変更された時
     Private Sub cmbPortName_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPortName.SelectedIndexChanged
-        SirialForcedClose()                                 ' シリアルポートをクローズする
+        SerialForcedClose()                                 ' シリアルポートをクローズする
         StartBtnColorNotReady()                             ' START ボタン グレイ
     End Sub
     Private Sub cmbBaudRate_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbBaudRate.SelectedIndexChanged
-        SirialForcedClose()                             ' シリアルポートをクローズする
+        SerialForcedClose()                             ' シリアルポートをクローズする
         StartBtnColorNotReady()                             ' START ボタン グレイ
     End Sub
     '処理中断
@@ -2047,7 +2047,7 @@ Vls:        Do While Lc < psizeX
             WritePrivateProfileString("ComPort", "PortName", cmbPortName.SelectedItem.ToString(), iniFileName)
         End If
         ' Assumes both combo boxes have a selection. Form1_Load always sets one.
-        Dim rateitem0 As BuadRateItem = cmbBaudRate.SelectedItem
+        Dim rateitem0 As BaudRateItem = cmbBaudRate.SelectedItem
         WritePrivateProfileString("ComPort", "Speed", rateitem0.BAUDRATE, iniFileName)
 
         WritePrivateProfileString("Analysis", "ScanMode", FreqModeFlg, iniFileName)
@@ -2115,7 +2115,7 @@ Vls:        Do While Lc < psizeX
     ''' List item for cmbBaudRate. ToString returns NAME, which the combo box displays, and BAUDRATE
     ''' carries the marker value saved to the INI.
     ''' </summary>
-    Private Class BuadRateItem
+    Private Class BaudRateItem
 
         Private m_name As String = "" 'name member variable
 
@@ -2194,7 +2194,7 @@ Vls:        Do While Lc < psizeX
     End Class
 
     Private Delegate Sub Delegate_RcvDataToTextBox(ByVal data As String)
-    Private Delegate Sub Delegate_SirialForcedClose()
+    Private Delegate Sub Delegate_SerialForcedClose()
     Private Delegate Sub Delegate_StartBtnColorNotReady()
     Private Delegate Sub Delegate_StartBtnColorReady()
 

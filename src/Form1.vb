@@ -128,7 +128,7 @@ Public Class Form1
         IniGet()                        ' INIファイル処理
 
         'COMポート名設定
-        Dim recorde As Integer = 0
+        Dim portCount As Integer = 0
         ' 内部変数 ports に検索されたシリアルポート名の配列を入れる
         Dim ports As String() = SerialPort.GetPortNames()
 
@@ -137,13 +137,13 @@ Public Class Form1
         For Each port As String In ports
             ' comboBox1 に一つずつ追加
             cmbPortName.Items.Add(port)
-            recorde += 1
+            portCount += 1
         Next
         If cmbPortName.Items.Count > 0 Then cmbPortName.SelectedIndex = 0
 
         ' Reselects the saved port if it is still present. Otherwise the first port found stays
         ' selected.
-        For cbi As Integer = 0 To recorde - 1
+        For cbi As Integer = 0 To portCount - 1
             If (cmbPortName.Items(cbi)) = comName Then
                 cmbPortName.SelectedIndex = cbi
                 Exit For
@@ -420,7 +420,7 @@ Public Class Form1
 
         Dim StartTime As Integer = 0
         Dim TOut As Integer = 0
-        Dim index As Integer
+        Dim pair As Integer
         If SerialPort1.IsOpen = True Then
             StartButton.Text = "Running"
             StartButton.BackColor = Color.Red
@@ -606,23 +606,23 @@ Public Class Form1
                 ' Splits the frequency in Hz into five two-digit decimal pairs. Example: 7,123,456
                 ' Hz gives 0, 7, 12, 34, 56, which become the bytes 00 07 12 34 56. At 200,400,000
                 ' Hz, the top pair is only 2.
-                index = FreqNowA \ 100000000
-                VfoNow(0) = IntToBcd(index)
+                pair = FreqNowA \ 100000000
+                VfoNow(0) = IntToBcd(pair)
 
-                FreqNowA = FreqNowA - (index * 100000000)
-                index = FreqNowA \ 1000000
-                VfoNow(1) = IntToBcd(index)
+                FreqNowA = FreqNowA - (pair * 100000000)
+                pair = FreqNowA \ 1000000
+                VfoNow(1) = IntToBcd(pair)
 
-                FreqNowA = FreqNowA - (index * 1000000)
-                index = (FreqNowA) \ 10000
-                VfoNow(2) = IntToBcd(index)
+                FreqNowA = FreqNowA - (pair * 1000000)
+                pair = (FreqNowA) \ 10000
+                VfoNow(2) = IntToBcd(pair)
 
-                FreqNowA = (FreqNowA) - (index * 10000)
-                index = (FreqNowA) \ 100
-                VfoNow(3) = IntToBcd(index)
+                FreqNowA = (FreqNowA) - (pair * 10000)
+                pair = (FreqNowA) \ 100
+                VfoNow(3) = IntToBcd(pair)
 
-                index = (FreqNowA) - (index * 100)
-                VfoNow(4) = IntToBcd(index)
+                pair = (FreqNowA) - (pair * 100)
+                VfoNow(4) = IntToBcd(pair)
 
                 ' Frame layout is FE FE, five BCD bytes with the most significant pair first, then
                 ' FD. Write sends exactly these 8 bytes, whatever size TxBuf was declared with.

@@ -528,7 +528,6 @@ Public Class Form1
 
                 Dim cFreqS As String = "0"          ' Sweep下限
                 Dim charS As Char
-                Dim stmp As Integer
                 For Each charS In StartFreqBox.Text
                     If (charS >= "0" And charS <= "9") Then ' 数値文字　"0～9"　を取り出す
                         cFreqS &= charS
@@ -541,8 +540,7 @@ Public Class Form1
                 If FreqStartKH < 1000 Then FreqStartKH = 0                              '周波数下限は、0KHz～
                 If (FreqStartKH > UpperLimitFreqKH - 1000) Then FreqStartKH = UpperLimitFreqKH - 1000  '上限-1000KHz
                 If FreqStartKH Mod 100 <> 0 Then        ' 20210118          丸め(100KHz単位)
-                    stmp = FreqStartKH
-                    FreqStartKH = (stmp \ 100) * 100
+                    FreqStartKH = (FreqStartKH \ 100) * 100
                 End If
                 StartFreqBox.Text = FreqStartKH.ToString("#,0")
 
@@ -559,8 +557,7 @@ Public Class Form1
                 ' within 1,000 to 200,000 KHz and at least 1,000 KHz above Start. The Start limit
                 ' of 199,000 keeps that last rule inside 200,000.
                 If FreqStopKH Mod 100 <> 0 Then
-                    stmp = FreqStopKH
-                    FreqStopKH = (stmp \ 100 + 1) * 100
+                    FreqStopKH = (FreqStopKH \ 100 + 1) * 100
                 End If
 
                 If FreqStopKH < 1000 Then FreqStopKH = 1000                 '最小値1MHz
@@ -747,8 +744,7 @@ TIloop:
 
                 ' Read returns the number of bytes actually taken, up to 512. Only that many are
                 ' turned into hex text, two characters per byte.
-                Dim Jsz As Integer = rx - 1
-                For i = 0 To Jsz
+                For i = 0 To rx - 1
                     CEdata &= ByteToHex(RxBuf(i))
                 Next
 
@@ -1686,11 +1682,9 @@ Vls:        Do While Lc < psizeX
             If e.Button = MouseButtons.Left Then
                 '左ボタンが押されたときの処理
                 If (ModifierKeys And Keys.Shift) = Keys.Shift Then '2 20200910
-                    Dim xt As Integer = e.X
-                    Dim yt As Integer = e.Y
                     ' psizeX \ Xstep500 is 1 here, so the column equals the pixel X. A psizeX
                     ' below 500 would make the divisor 0 and the division throw.
-                    current = xt \ (psizeX \ Xstep500) '20200911
+                    current = e.X \ (psizeX \ Xstep500) '20200911
 
                     ' Mark holds 1 for the left-click marker, 2 for Shift, and 4 for Ctrl, so each
                     ' entry is 0 to 7. The bit is cleared everywhere before it is set at the
@@ -1705,9 +1699,7 @@ Vls:        Do While Lc < psizeX
 
                     Mark(current) += 2
                 ElseIf (ModifierKeys And Keys.Control) = Keys.Control Then '4
-                    Dim xt As Integer = e.X
-                    Dim yt As Integer = e.Y
-                    current = xt \ (psizeX \ Xstep500) '20200911
+                    current = e.X \ (psizeX \ Xstep500) '20200911
 
                     For index As Integer = 0 To XstepMax
                         If Mark(index) = 4 Or Mark(index) = 5 Or Mark(index) = 6 Or Mark(index) = 7 Then
@@ -1718,9 +1710,7 @@ Vls:        Do While Lc < psizeX
 
                     Mark(current) += 4
                 Else
-                    Dim xt As Integer = e.X
-                    Dim yt As Integer = e.Y
-                    current = xt \ (psizeX \ Xstep500) '20200911
+                    current = e.X \ (psizeX \ Xstep500) '20200911
 
                     For index As Integer = 0 To XstepMax
                         If Mark(index) = 1 Or Mark(index) = 3 Or Mark(index) = 5 Or Mark(index) = 7 Then
@@ -1740,10 +1730,6 @@ Vls:        Do While Lc < psizeX
             ' A right click only removes that kind of marker. The column clicked does not matter.
             If e.Button = MouseButtons.Right Then
                 If (ModifierKeys And Keys.Shift) = Keys.Shift Then
-                    Dim xt As Integer = e.X
-                    Dim yt As Integer = e.Y
-                    current = xt \ (psizeX \ Xstep500) '20200911
-
                     For index As Integer = 0 To XstepMax
                         If Mark(index) = 2 Or Mark(index) = 3 Or Mark(index) = 6 Or Mark(index) = 7 Then
                             Mark(index) -= 2
@@ -1752,10 +1738,6 @@ Vls:        Do While Lc < psizeX
                     Next
 
                 ElseIf (ModifierKeys And Keys.Control) = Keys.Control Then
-                    Dim xt As Integer = e.X
-                    Dim yt As Integer = e.Y
-                    current = xt \ (psizeX \ Xstep500) '20200911
-
                     For index As Integer = 0 To XstepMax
                         If Mark(index) = 4 Or Mark(index) = 5 Or Mark(index) = 6 Or Mark(index) = 7 Then
                             Mark(index) -= 4
@@ -1764,10 +1746,6 @@ Vls:        Do While Lc < psizeX
                     Next
 
                 Else
-                    Dim xt As Integer = e.X
-                    Dim yt As Integer = e.Y
-                    current = xt \ (psizeX \ Xstep500) '20200911
-
                     For index As Integer = 0 To XstepMax
                         If Mark(index) = 1 Or Mark(index) = 3 Or Mark(index) = 5 Or Mark(index) = 7 Then
                             Mark(index) -= 1
@@ -2036,7 +2014,7 @@ Vls:        Do While Lc < psizeX
     ''' </summary>
     Private Sub IniPut()
 
-        WritePrivateProfileString("Form1Text", "Text", Me.Text.ToString(), iniFileName)
+        WritePrivateProfileString("Form1Text", "Text", Me.Text, iniFileName)
 
         WritePrivateProfileString("Form1Point", "Xpos", Me.Location.X, iniFileName)
         WritePrivateProfileString("Form1Point", "Ypos", Me.Location.Y, iniFileName)

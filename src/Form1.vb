@@ -962,7 +962,7 @@ X5RTN:
     'Vals refresh ３つの重なったグラフの値を書き換える条件
     Private Sub CenterFreqBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CenterFreqBox.TextChanged
         Dim i As Integer
-        For i = 0 To 500
+        For i = 0 To XstepMax
             CalbVal(i) = 0                          ' 周波数変更でキャリブレーション無→Calb有
         Next
         SweepModeFlg = 0                            ' Calbモード
@@ -1327,7 +1327,7 @@ Vls:        Do While Lc < psizeX
                 Ply = (psizeY / Pt) * Ht                          'Setup point (L)
                 Ply = psizeY - Ply                                   'Draw point (Y)
                 If CalbVal(B01) <> 9999 Then
-                    g.DrawLine(myPen4, Plx, 400, Plx, Ply)               'Draw
+                    g.DrawLine(myPen4, Plx, psizeY, Plx, Ply)               'Draw
                 End If
             End If
         Next A01
@@ -1966,7 +1966,7 @@ Vls:        Do While Lc < psizeX
             fSwr = Math.Log10(swr) * 360                ' 10で360
 
             If fSwr > 399 Then fSwr = 399
-            Yposi = 400 - Math.Round(fSwr)
+            Yposi = psizeY - Math.Round(fSwr)
         Else
             Yposi = 0
         End If

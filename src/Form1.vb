@@ -260,7 +260,7 @@ Public Class Form1
 
 
         '各グラフの重ね方設定
-        PictureBoxG2.Parent = PictureBoxG1            ' PictureBoxG2 the Parent of PictureBoxG1
+        PictureBoxG2.Parent = PictureBoxG1            ' PictureBoxG1 is the parent of PictureBoxG2
         PictureBoxG3.Parent = PictureBoxG2
         PictureBoxM1.Parent = PictureBoxG3
         PictureBoxM2.Parent = PictureBoxM1
